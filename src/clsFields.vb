@@ -10,6 +10,269 @@ Partial Public Class clsFields
 
 
     ''' <summary>
+    ''' Baut die Feldliste der Tabelle auf. Die Tabelle hat ihre Namen, Schlüssel und Flags bereits
+    ''' gesetzt; IsCloudDB wählt das Layout der Cloud-Datenbank.
+    ''' </summary>
+    Public Sub New(ByVal Table As clsTable, ByVal IsCloudDB As Boolean)
+        _Table = Table
+        _Fields = New List(Of clsField)
+
+        Dim bEditVisible As Boolean = False
+
+        '** Schlüsselfelder (NOT NULL)
+        For Each sName As String In _Table.PrimaryKeyDefinition.Split(","c)
+            sName = sName.Trim
+            If sName = "" OrElse Contains(sName) Then Continue For
+            If sName.ToUpper.StartsWith("GUID_") Then
+                AddField_GUID(sName)
+            ElseIf String.Equals(sName, _Table.KeyFieldName, StringComparison.OrdinalIgnoreCase) Then
+                _Fields.Add(New clsField(_Table.TableName, sName, sName, _Table.KeyFieldDataType) With {.AllowNull = False})
+            Else
+                _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")) With {.AllowNull = False})
+            End If
+        Next
+
+        '** GUID- und ID-Feld
+        If _Table.GUIDFieldName.Trim <> "" AndAlso Not Contains(_Table.GUIDFieldName) Then AddField_GUID(_Table.GUIDFieldName, AllowNull:=True)
+        If _Table.IDFieldName.Trim <> "" AndAlso Not Contains(_Table.IDFieldName) Then
+            _Fields.Add(New clsField(_Table.TableName, _Table.IDFieldName, _Table.IDFieldName, System.Type.GetType("System.Int32")))
+        End If
+
+        '** Titelfelder
+        Dim liCaptionFields As New List(Of String) From {_Table.CaptionFieldName}
+        liCaptionFields.AddRange(_Table.CaptionFields)
+        For Each sName As String In liCaptionFields
+            If sName.Trim <> "" AndAlso Not Contains(sName) Then
+                _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+            End If
+        Next
+
+        '** Felder, die nur die Kataloge (Views, Indexe, Trigger, Update-Statements) nennen
+        Select Case _Table.Table
+            Case clsTables.eTables.tblArten
+                For Each sName As String In {"Autor", "SysCode", "FFH", "BNatSchG"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+                For i = 1 To 16
+                    _Fields.Add(New clsField(_Table.TableName, "RL2000" & i, "RL2000" & i, System.Type.GetType("System.String")))
+                Next
+                For Each sName As String In {"ID_Gruppe", "ID_Kategorie"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+                _Fields.Add(New clsField(_Table.TableName, "Art_User", "Art_User", System.Type.GetType("System.String")) With {
+                            .FieldLength = 255,
+                            .IsUnicodeField = True})
+                AddFields_Kategorie()
+                AddFields_Modul()
+                AddField_Euring()
+                AddField_BirdBase()
+                AddFields_Sprachen("Art")
+            Case clsTables.eTables.tblArtenMemos
+                For Each sName As String In {"Synonyme", "Bemerkung"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")) With {.FieldLength = 0})
+                Next
+            Case clsTables.eTables.tblArtenRegion
+                For Each sName As String In {"xMinBBox", "xMaxBBox", "yMinBBox", "yMaxBBox"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 8})
+                Next
+            Case clsTables.eTables.tblAtlas, clsTables.eTables.tblBeobachter, clsTables.eTables.tblHerkunft, clsTables.eTables.tblSammlung
+                AddField_Reference()
+            Case clsTables.eTables.tblAufnahme
+                For Each sName As String In {"Hoehe_B1", "Hoehe_B2", "Hoehe_B3", "Hoehe_K1", "Hoehe_K2", "Hoehe_M1", "Hoehe_S1", "Hoehe_S2"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+            Case clsTables.eTables.tblAufnahmeDetails
+                AddField_GUID("GUID_Aufnahme", AllowNull:=True)
+            Case clsTables.eTables.tblBeobachterLizenzen, clsTables.eTables.tblBeobachterMapping, clsTables.eTables.tblRingausgabe
+                AddField_GUID("GUID_Beobachter", AllowNull:=True)
+            Case clsTables.eTables.tblRinge
+                AddField_GUID("GUID_Beobachter", AllowNull:=True)
+                AddField_Deleted()
+            Case clsTables.eTables.tblBiotopReferenz
+                AddField_Visible()
+            Case clsTables.eTables.tblConfigWMS
+                For Each sName As String In {"ScaleHintMax", "ScaleHintMin"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+            Case clsTables.eTables.tblDaten
+                _Fields.Add(New clsField(_Table.TableName, "ID_Art", "ID_Art", System.Type.GetType("System.Int32")))
+                _Fields.Add(New clsField(_Table.TableName, "Datum", "Datum", System.Type.GetType("System.DateTime")))
+                For Each sName As String In {"Monat", "Jahr"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+                For Each sName As String In {"MTB", "MTBQ", "Ortsbezeichnung", "Anzahl", "Details"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+                _Fields.Add(New clsField(_Table.TableName, "Bemerkung", "Bemerkung", System.Type.GetType("System.String")) With {.FieldLength = 0})
+                For Each sName As String In {"Biotop", "Raster", "Region", "Hoehe", "Quelle", "Merkmal", "Ringnummer", "Zentrale", "Ringserie"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+                For Each sName As String In {"GUID_Datenbankherkunft", "GUID_Beobachter", "GUID_Herkunft", "GUID_Atlas", "GUID_Bestimmer", "GUID_Group"}
+                    AddField_GUID(sName, AllowNull:=True)
+                Next
+                For Each sName As String In {"ID_Einheit", "ID_Kategorie", "ID_Nachweistyp", "ID_Qualitaet", "ID_Reproduktion", "ID_Verhalten", "ID_Toleranz", "ID_Herausgabegenauigkeit", "ID_AddIn"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+                For Each sName As String In {"Allochthonie", "Flag_Export", "Flag_LastImport", "Flag_Filter", "Flag_Beringung", "Flag_Aggregiert", "Flag", "Flag_Trash"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Boolean")))
+                Next
+                AddField_Deleted()
+                For Each sName As String In {"xWGS84", "yWGS84"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 14})
+                Next
+                For Each sName As String In {"Len5Finger", "LenDaumen", "LenUnterarm", "Masse", "Masse_kg_gesamt"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+            Case clsTables.eTables.tblTrash
+                For Each sName As String In {"xWGS84", "yWGS84"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 14})
+                Next
+                For Each sName As String In {"Len5Finger", "LenDaumen", "LenUnterarm", "Masse", "Masse_kg_gesamt"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+                For Each sName As String In {"ID_Toleranz", "ID_Herausgabegenauigkeit"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+            Case clsTables.eTables.tblDatenZusatz
+                For Each sName As String In {"Flugstrecke", "LenFluegel", "LenTeilfeder", "wwFlugstrecke"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+            Case clsTables.eTables.tblDatenAnzahl
+                AddField_GUID("GUID_Daten", AllowNull:=True)
+                _Fields.Add(New clsField(_Table.TableName, "ID_AnzahlTyp", "ID_AnzahlTyp", System.Type.GetType("System.Int32")))
+            Case clsTables.eTables.tblDatenRegionen
+                AddField_GUID("GUID_Daten", AllowNull:=True)
+            Case clsTables.eTables.tblDatenGeometrie
+                Dim liKoordinaten As New List(Of String) From {"X", "Y"}
+                For i = 0 To 5
+                    liKoordinaten.Add("Raster_" & i & "_X")
+                    liKoordinaten.Add("Raster_" & i & "_Y")
+                Next
+                For Each sName As String In liKoordinaten
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 8})
+                Next
+                _Fields.Add(New clsField(_Table.TableName, "sFeature", "sFeature", System.Type.GetType("System.String")) With {.FieldLength = 0})
+                For Each sName As String In {"RasterItem", "RasterName", "Raster"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+            Case clsTables.eTables.tblDetails
+                _Fields.Add(New clsField(_Table.TableName, "ID_UF", "ID_UF", System.Type.GetType("System.Int32")))
+                AddField_GUID("GUID_Daten", AllowNull:=True)
+                _Fields.Add(New clsField(_Table.TableName, "UserItem", "UserItem", System.Type.GetType("System.String")))
+            Case clsTables.eTables.tblErrorLog
+                For Each sName As String In {"AppVersion", "ErrDescription", "ErrSource", "Procedur"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+            Case clsTables.eTables.tblFFHBewertung
+                _Fields.Add(New clsField(_Table.TableName, "ID_Art", "ID_Art", System.Type.GetType("System.Int32")))
+                AddField_GUID("GUID_Ort", AllowNull:=True)
+                _Fields.Add(New clsField(_Table.TableName, "Jahr", "Jahr", System.Type.GetType("System.Int32")))
+                _Fields.Add(New clsField(_Table.TableName, "Flag_Zeitraum", "Flag_Zeitraum", System.Type.GetType("System.Boolean")))
+                _Fields.Add(New clsField(_Table.TableName, "Wert_Double", "Wert_Double", System.Type.GetType("System.Double")))
+                _Fields.Add(New clsField(_Table.TableName, "Gutachterlich_Begruendung", "Gutachterlich_Begruendung", System.Type.GetType("System.String")) With {.FieldLength = 0})
+            Case clsTables.eTables.tblFFHLRTBewertung
+                _Fields.Add(New clsField(_Table.TableName, "Gutachterlich_Begruendung", "Gutachterlich_Begruendung", System.Type.GetType("System.String")) With {.FieldLength = 0})
+            Case clsTables.eTables.tblFFHKBS
+                For Each sName As String In {"Grenze_A", "Grenze_C"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+            Case clsTables.eTables.tblGeometrie
+                For Each sName As String In {"xWGS84", "yWGS84", "xMinBBox", "xMaxBBox", "yMinBBox", "yMaxBBox"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 14})
+                Next
+                For Each sName As String In {"Area", "Perimeter", "Length", "Width", "Height"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
+                Next
+                _Fields.Add(New clsField(_Table.TableName, "WKB", "WKB", System.Type.GetType("System.String")) With {.FieldLength = 0})
+                _Fields.Add(New clsField(_Table.TableName, "ID_Toleranz", "ID_Toleranz", System.Type.GetType("System.Int32")))
+                AddField_Deleted()
+            Case clsTables.eTables.tblGeometrieDetails
+                _Fields.Add(New clsField(_Table.TableName, "ID_Zusatzinfo", "ID_Zusatzinfo", System.Type.GetType("System.Int32")))
+                AddField_GUID("GUID_Ort", AllowNull:=True)
+            Case clsTables.eTables.tblGeometrieJournal, clsTables.eTables.tblGeometrieRegionMapping, clsTables.eTables.tblGeometrieShapeData, clsTables.eTables.tblGeometrieTimeLine
+                AddField_GUID("GUID_Ort", AllowNull:=True)
+            Case clsTables.eTables.tblLockStatus
+                For Each sName As String In {"ID_Entity", "ID_LockType"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+            Case clsTables.eTables.tblMonitoringDaten
+                _Fields.Add(New clsField(_Table.TableName, "Wert", "Wert", System.Type.GetType("System.String")) With {.FieldLength = 0})
+            Case clsTables.eTables.tblParameter
+                _Fields.Add(New clsField(_Table.TableName, "Wert", "Wert", System.Type.GetType("System.String")) With {
+                            .FieldLength = 0,
+                            .IsUnicodeField = True})
+            Case clsTables.eTables.tblRegionen, clsTables.eTables.tblRingserien
+                AddField_Deleted()
+            Case clsTables.eTables.tblRingnummerAlias
+                For Each sName As String In {"Zentrale", "Ringserie", "Ringnummer", "Alias_Zentrale", "Alias_Ringserie", "Alias_Ringnummer"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                Next
+            Case clsTables.eTables.tblUserMaps
+                For Each sName As String In {"X", "Y", "nX1", "nY1", "nX2", "nY2", "BAx", "BAy"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 8})
+                Next
+            Case clsTables.eTables.tblVersion
+                _Fields.Add(New clsField(_Table.TableName, "StdEPSG", "StdEPSG", System.Type.GetType("System.String")))
+        End Select
+
+        '** Bearbeitbare Felder (ein Element, Namen durch Kommas getrennt)
+        For Each sName As String In _Table.EditableFields(0).Split(","c)
+            sName = sName.Trim
+            If sName.ToLower = "flag_visible" Then bEditVisible = True
+            If sName = "" OrElse Contains(sName) Then Continue For
+            Select Case sName.ToLower
+                Case "flag_visible"
+                    AddField_Visible()
+                Case "flag_deleted"
+                    AddField_Deleted()
+                Case Else
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+            End Select
+        Next
+        If _Table.HasFlagVisible AndAlso Not Contains("Flag_Visible") Then AddField_Visible()
+
+        '** Synchronisationsfelder
+        If _Table.IsCloudDBDataTable Then AddFields_Cloud(IsCloudDB)
+
+        '** Schlüsselfelder der Cloud-Datenbank (NOT NULL)
+        If IsCloudDB Then
+            Dim liCloudKeys As New List(Of String) From {_Table.KeyFieldNameCloud, _Table.IdentityFieldNameCloud}
+            liCloudKeys.AddRange(_Table.PrimaryKeyDefinitionCloud.Split(","c))
+            For Each sName As String In liCloudKeys
+                sName = sName.Trim
+                If sName = "" OrElse Contains(sName) Then Continue For
+                If sName.ToUpper.StartsWith("GUID_") Then
+                    AddField_GUID(sName)
+                Else
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")) With {.AllowNull = False})
+                End If
+            Next
+        End If
+
+        '** Vom Anwender ausblendbare Referenzlisten
+        If _Table.IsReferenzDBTable AndAlso bEditVisible Then
+            AddField_Sort()
+            AddField_Deprecated()
+        End If
+
+        SetIntelliSense(_Table.CaptionFieldName)
+        SetIntelliSense(_Table.CaptionFields.ToArray)
+    End Sub
+
+
+    ''' <summary>
     ''' Marks existing columns for autocomplete, matching names ordinally and ignoring case. It must
     ''' run after the columns are added to _Fields. A name with no matching column is skipped
     ''' silently, and a Nothing array does nothing.
