@@ -54,7 +54,7 @@ Partial Public Class clsFields
                     _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
                 Next
                 For i = 1 To 16
-                    _Fields.Add(New clsField(_Table.TableName, "RL2000" & i, "RL2000" & i, System.Type.GetType("System.String")))
+                    _Fields.Add(New clsField(_Table.TableName, "RL200" & i.ToString("00"), "RL200" & i.ToString("00"), System.Type.GetType("System.String")))
                 Next
                 For Each sName As String In {"ID_Gruppe", "ID_Kategorie"}
                     _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
