@@ -96,48 +96,41 @@ Partial Public Class clsFields
                 For Each sName As String In {"ScaleHintMax", "ScaleHintMin"}
                     _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
                 Next
-            Case clsTables.eTables.tblDaten
-                _Fields.Add(New clsField(_Table.TableName, "ID_Art", "ID_Art", System.Type.GetType("System.Int32")))
-                _Fields.Add(New clsField(_Table.TableName, "Datum", "Datum", System.Type.GetType("System.DateTime")))
-                For Each sName As String In {"Monat", "Jahr"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
-                Next
-                For Each sName As String In {"MTB", "MTBQ", "Ortsbezeichnung", "Anzahl", "Details"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
-                Next
-                _Fields.Add(New clsField(_Table.TableName, "Bemerkung", "Bemerkung", System.Type.GetType("System.String")) With {.FieldLength = 0})
-                For Each sName As String In {"Biotop", "Raster", "Region", "Hoehe", "Quelle", "Merkmal", "Ringnummer", "Zentrale", "Ringserie"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
-                Next
-                For Each sName As String In {"GUID_Datenbankherkunft", "GUID_Beobachter", "GUID_Herkunft", "GUID_Atlas", "GUID_Bestimmer", "GUID_Group"}
-                    AddField_GUID(sName, AllowNull:=True)
-                Next
-                For Each sName As String In {"ID_Einheit", "ID_Kategorie", "ID_Nachweistyp", "ID_Qualitaet", "ID_Reproduktion", "ID_Verhalten", "ID_Toleranz", "ID_Herausgabegenauigkeit", "ID_AddIn"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
-                Next
-                For Each sName As String In {"Allochthonie", "Flag_Export", "Flag_LastImport", "Flag_Filter", "Flag_Beringung", "Flag_Aggregiert", "Flag", "Flag_Trash"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Boolean")))
-                Next
-                AddField_Deleted()
-                For Each sName As String In {"xWGS84", "yWGS84"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
-                                .Decimal_Length = 18,
-                                .Decimal_Precision = 14})
-                Next
-                For Each sName As String In {"Len5Finger", "LenDaumen", "LenUnterarm", "Masse", "Masse_kg_gesamt"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
-                Next
-            Case clsTables.eTables.tblTrash
-                For Each sName As String In {"xWGS84", "yWGS84"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
-                                .Decimal_Length = 18,
-                                .Decimal_Precision = 14})
-                Next
-                For Each sName As String In {"Len5Finger", "LenDaumen", "LenUnterarm", "Masse", "Masse_kg_gesamt"}
-                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
-                Next
+            Case clsTables.eTables.tblDaten, clsTables.eTables.tblTrash
+                If _Table.Table = clsTables.eTables.tblDaten Then
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Art", "ID_Art", System.Type.GetType("System.Int32")))
+                    _Fields.Add(New clsField(_Table.TableName, "Datum", "Datum", System.Type.GetType("System.DateTime")))
+                    For Each sName As String In {"Monat", "Jahr"}
+                        _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                    Next
+                    For Each sName As String In {"MTB", "MTBQ", "Ortsbezeichnung", "Anzahl", "Details"}
+                        _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                    Next
+                    _Fields.Add(New clsField(_Table.TableName, "Bemerkung", "Bemerkung", System.Type.GetType("System.String")) With {.FieldLength = 0})
+                    For Each sName As String In {"Biotop", "Raster", "Region", "Hoehe", "Quelle", "Merkmal", "Ringnummer", "Zentrale", "Ringserie"}
+                        _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.String")))
+                    Next
+                    For Each sName As String In {"GUID_Datenbankherkunft", "GUID_Beobachter", "GUID_Herkunft", "GUID_Atlas", "GUID_Bestimmer", "GUID_Group"}
+                        AddField_GUID(sName, AllowNull:=True)
+                    Next
+                    For Each sName As String In {"ID_Einheit", "ID_Kategorie", "ID_Nachweistyp", "ID_Qualitaet", "ID_Reproduktion", "ID_Verhalten", "ID_AddIn"}
+                        _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                    Next
+                    For Each sName As String In {"Allochthonie", "Flag_Export", "Flag_LastImport", "Flag_Filter", "Flag_Beringung", "Flag_Aggregiert", "Flag", "Flag_Trash"}
+                        _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Boolean")))
+                    Next
+                    AddField_Deleted()
+                End If
                 For Each sName As String In {"ID_Toleranz", "ID_Herausgabegenauigkeit"}
                     _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Int32")))
+                Next
+                For Each sName As String In {"xWGS84", "yWGS84"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Decimal")) With {
+                                .Decimal_Length = 18,
+                                .Decimal_Precision = 14})
+                Next
+                For Each sName As String In {"Len5Finger", "LenDaumen", "LenUnterarm", "Masse", "Masse_kg_gesamt"}
+                    _Fields.Add(New clsField(_Table.TableName, sName, sName, System.Type.GetType("System.Double")))
                 Next
             Case clsTables.eTables.tblDatenZusatz
                 For Each sName As String In {"Flugstrecke", "LenFluegel", "LenTeilfeder", "wwFlugstrecke"}
