@@ -6,6 +6,18 @@ Public Class FieldsTests
         Return CloudColumns.Where(Function(s) oTable.Fields.Contains(s)).ToList
     End Function
 
+    ''' <summary>Runs Check in the local, then in the cloud layout, and sets the local one back.</summary>
+    Private Shared Sub InEachLayout(ByVal Check As Action(Of Boolean))
+        For Each bCloud In {False, True}
+            clsTables.cIsCloudDB = bCloud
+            Try
+                Check(bCloud)
+            Finally
+                clsTables.cIsCloudDB = False
+            End Try
+        Next
+    End Sub
+
     <Fact>
     Public Sub Fields_ByPositionAndName_LocalAndCloud()
         Dim oDaten As clsTable = New clsTables().Table(clsTables.eTables.tblDaten)
@@ -33,52 +45,42 @@ Public Class FieldsTests
 
     <Fact>
     Public Sub Fields_KeyColumnsAreNotNullInBothLayouts()
-        For Each bCloud In {False, True}
-            clsTables.cIsCloudDB = bCloud
-            Try
-                Dim oTables As New clsTables
-                For i As Integer = 0 To oTables.Count - 1
-                    Dim oTable As clsTable = oTables(i)
-                    Dim sKeys As String = If(bCloud, oTable.PrimaryKeyDefinitionCloud & "," & oTable.PrimaryKeyDefinition, oTable.PrimaryKeyDefinition)
-                    Assert.NotEqual("", oTable.PrimaryKeyDefinition)
-                    For Each sKey In sKeys.Split(","c).Where(Function(s) s <> "")
-                        Assert.True(oTable.Fields.Contains(sKey), oTable.TableName & "." & sKey)
-                        If Not bCloud OrElse Not oTable.Fields(sKey).AllowNull Then Continue For
-                        ' In the cloud layout only a cloud key that the local layout already lists may stay nullable.
-                        Assert.True(oTable.IDFieldName = sKey, oTable.TableName & "." & sKey)
-                    Next
-                    For Each sKey In oTable.PrimaryKeyDefinition.Split(","c)
-                        Assert.False(oTable.Fields(sKey).AllowNull, oTable.TableName & "." & sKey)
-                    Next
+        InEachLayout(Sub(bCloud)
+            Dim oTables As New clsTables
+            For i As Integer = 0 To oTables.Count - 1
+                Dim oTable As clsTable = oTables(i)
+                Dim sKeys As String = If(bCloud, oTable.PrimaryKeyDefinitionCloud & "," & oTable.PrimaryKeyDefinition, oTable.PrimaryKeyDefinition)
+                Assert.NotEqual("", oTable.PrimaryKeyDefinition)
+                For Each sKey In sKeys.Split(","c).Where(Function(s) s <> "")
+                    Assert.True(oTable.Fields.Contains(sKey), oTable.TableName & "." & sKey)
+                    If Not bCloud OrElse Not oTable.Fields(sKey).AllowNull Then Continue For
+                    ' In the cloud layout only a cloud key that the local layout already lists may stay nullable.
+                    Assert.True(oTable.IDFieldName = sKey, oTable.TableName & "." & sKey)
                 Next
-            Finally
-                clsTables.cIsCloudDB = False
-            End Try
-        Next
+                For Each sKey In oTable.PrimaryKeyDefinition.Split(","c)
+                    Assert.False(oTable.Fields(sKey).AllowNull, oTable.TableName & "." & sKey)
+                Next
+            Next
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Fields_HoldEveryColumnOfTheIndexesAndConstraints()
-        For Each bCloud In {False, True}
-            clsTables.cIsCloudDB = bCloud
-            Try
-                Dim oTables As New clsTables
-                Dim oIndexes As New clsMultiIndexes(bCloud)
-                For i As Integer = 0 To oIndexes.Count - 1
-                    For Each sPart In oIndexes(i).MultiIndexSQL.Split(","c)
-                        Dim sColumn As String = sPart.Trim.Split(" "c)(0)
-                        Assert.True(oTables.TableByName(oIndexes(i).TableName).Fields.Contains(sColumn), oIndexes(i).Name & ": " & sColumn)
-                    Next
+        InEachLayout(Sub(bCloud)
+            Dim oTables As New clsTables
+            Dim oIndexes As New clsMultiIndexes(bCloud)
+            For i As Integer = 0 To oIndexes.Count - 1
+                For Each sPart In oIndexes(i).MultiIndexSQL.Split(","c)
+                    Dim sColumn As String = sPart.Trim.Split(" "c)(0)
+                    Assert.True(oTables.TableByName(oIndexes(i).TableName).Fields.Contains(sColumn), oIndexes(i).Name & ": " & sColumn)
                 Next
-                Dim oConstraints As New clsConstraints
-                For i As Integer = 0 To oConstraints.Count - 1
-                    Assert.True(oTables.TableByName(oConstraints(i).PrimaryTableName).Fields.Contains(oConstraints(i).PrimaryFieldName))
-                    Assert.True(oTables.TableByName(oConstraints(i).ForeignTableName).Fields.Contains(oConstraints(i).ForeignFieldName))
-                Next
-            Finally
-                clsTables.cIsCloudDB = False
-            End Try
-        Next
+            Next
+            Dim oConstraints As New clsConstraints
+            For i As Integer = 0 To oConstraints.Count - 1
+                Assert.True(oTables.TableByName(oConstraints(i).PrimaryTableName).Fields.Contains(oConstraints(i).PrimaryFieldName))
+                Assert.True(oTables.TableByName(oConstraints(i).ForeignTableName).Fields.Contains(oConstraints(i).ForeignFieldName))
+            Next
+        End Sub)
     End Sub
 
     <Fact>
