@@ -242,7 +242,8 @@ Public Class clsFunctions
                         SQL.Append(" NOT NULL")
                     End If
                 ' On SQLite, Boolean fields are always NOT NULL, even when AllowNull is set. The
-                ' null clause comes before DEFAULT, and the default has no parentheses.
+                ' null clause comes before DEFAULT, and the default has no parentheses, so
+                ' GETDATE() becomes CURRENT_TIMESTAMP.
                 Case eDBMS.SQLite
                     If oField.AllowNull AndAlso Not oField.DataType.FullName.ToLower = "system.boolean" Then
                         SQL.Append(" NULL")
@@ -251,7 +252,7 @@ Public Class clsFunctions
                     End If
 
                     DefaultValue = oField.DefaultValue
-                    If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "NOW()"
+                    If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "CURRENT_TIMESTAMP"
                     If Not oField.DefaultValue.Trim = "" Then
                         SQL.Append(" DEFAULT " & DefaultValue)
                     ElseIf oField.DataType.FullName.ToLower = "system.boolean" Then
@@ -275,7 +276,7 @@ Public Class clsFunctions
                     End If
             End Select
             ' The separator is written only between fields, so a skipped last geometry field
-            ' leaves a trailing ", ".
+            ' leaves a trailing ", ": PRIMARY KEY follows it, or it is cut off below when there is none.
             If i < oFields.Count - 1 Then
                 SQL.Append(", ")
             End If
@@ -289,6 +290,8 @@ Public Class clsFunctions
                 SQL.Append(", ")
             End If
             SQL.Append("PRIMARY KEY (" & oTable.PrimaryKeyDefinition.Trim & ")")
+        ElseIf SQL.ToString.EndsWith(", ") Then
+            SQL.Length -= 2
         End If
         SQL.Append(")")
 
@@ -336,10 +339,11 @@ Public Class clsFunctions
         SQL.Append(ExeAccess.GetSQLDataType(oField.DataType, ExeAccess.DBMS(oCnn), oField.FieldSQLType, oField.FieldLength, oField.IsUnicodeField, oField.Decimal_Length, oField.Decimal_Precision, oField.Oracle_MemoAsCLOB) & " ")
 
         Select Case ExeAccess.DBMS(oCnn)
-            ' SQLite defaults are written without parentheses, and GETDATE() becomes "NOW ()".
+            ' SQLite defaults are written without parentheses, and GETDATE() becomes
+            ' CURRENT_TIMESTAMP.
             Case eDBMS.SQLite
                 DefaultValue = oField.DefaultValue
-                If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "NOW ()"
+                If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "CURRENT_TIMESTAMP"
                 If Not oField.DefaultValue.Trim = "" Then
                     SQL.Append(" DEFAULT " & DefaultValue)
                 ElseIf oField.DataType.FullName.ToLower = "system.boolean" Then
@@ -348,6 +352,9 @@ Public Class clsFunctions
             Case Else
                 DefaultValue = oField.DefaultValue
                 If ExeAccess.DBMS(oCnn) = eDBMS.PostgreSQL AndAlso DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "CURRENT_TIMESTAMP"
+                ' As in CreateTable, Oracle gets SYSDATE and MySQL NOW().
+                If ExeAccess.DBMS(oCnn) = eDBMS.Oracle AndAlso DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "SYSDATE"
+                If ExeAccess.DBMS(oCnn) = eDBMS.MySQL AndAlso DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "NOW()"
                 If Not DefaultValue.Trim = "" Then
                     SQL.Append(" DEFAULT(" & DefaultValue & ")")
                 ElseIf oField.DataType.FullName.ToLower = "system.boolean" Then

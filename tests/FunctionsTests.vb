@@ -100,7 +100,7 @@ Public Class FunctionsTests
         Assert.Contains("Date_Create DateTime  DEFAULT(SYSDATE) NULL", _Access.Executed(1))
         Assert.Contains("Flag_Sync Boolean  DEFAULT(0) NULL", _Access.Executed(1))
         Assert.Contains("Date_Create DateTime  DEFAULT(NOW()) NULL", _Access.Executed(2))
-        Assert.Contains("[Date_Create] DateTime  NULL DEFAULT NOW()", _Access.Executed(3))
+        Assert.Contains("[Date_Create] DateTime  NULL DEFAULT CURRENT_TIMESTAMP,", _Access.Executed(3))
         Assert.Contains("[Flag_Sync] Boolean  NOT NULL DEFAULT 0", _Access.Executed(3))
         Assert.Contains("[GUID_Atlas] Guid  NOT NULL,", _Access.Executed(3))
         Assert.StartsWith("CREATE TABLE dbo.tblAtlas (", _Access.Executed(4))
@@ -118,6 +118,12 @@ Public Class FunctionsTests
 
         Assert.Equal("CREATE TABLE public.tblVersion (ID Int32  NOT NULL, PRIMARY KEY (ID))", _Access.Executed(0))
         Assert.Contains("StdEPSG String", _Access.Executed(1))
+
+        ' Without a primary key, the skipped last field leaves no comma behind.
+        oTable.KeyFieldName = ""
+        _Access.TargetDBMS = eDBMS.PostgreSQL
+        clsFunctions.CreateTable(oTable, Nothing)
+        Assert.Equal("CREATE TABLE public.tblVersion (ID Int32  NOT NULL)", _Access.Executed(2))
     End Sub
 
     <Fact>
@@ -152,12 +158,18 @@ Public Class FunctionsTests
         clsFunctions.CreateField(oTable, oTable.Fields("Flag_Sync"), Nothing)
         _Access.TargetDBMS = eDBMS.MSSQL
         clsFunctions.CreateField(oTable, oDate, Nothing)
+        _Access.TargetDBMS = eDBMS.Oracle
+        clsFunctions.CreateField(oTable, oDate, Nothing)
+        _Access.TargetDBMS = eDBMS.MySQL
+        clsFunctions.CreateField(oTable, oDate, Nothing)
 
         Assert.Equal({"ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT(CURRENT_TIMESTAMP) NOT NULL",
                       "ALTER TABLE public.tblAtlas ADD Flag_Sync Boolean  DEFAULT(0) NULL",
-                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT NOW () NOT NULL",
+                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT CURRENT_TIMESTAMP NOT NULL",
                       "ALTER TABLE public.tblAtlas ADD Flag_Sync Boolean  DEFAULT 0 NULL",
-                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT(getdate()) NOT NULL"}, _Access.Executed)
+                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT(getdate()) NOT NULL",
+                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT(SYSDATE) NOT NULL",
+                      "ALTER TABLE public.tblAtlas ADD Datum DateTime  DEFAULT(NOW()) NOT NULL"}, _Access.Executed)
     End Sub
 
     <Fact>
