@@ -467,7 +467,7 @@ Public Class clsTriggerProcedures
         ' When coordinates, publication accuracy or tolerance of a record change, its derived
         ' geometry and region rows are deleted. Only UPDATE does this; other operations pass
         ' straight through.
-        sb.Append("IF OLD.xWGS84 != NEW.xWGS84 OR OLD.yWGS84 != NEW.yWGS84 OR OLD.ID_Herausgabegenauigkeit != NEW.ID_Herausgabegenauigkeit OR OLD.ID_Toleranz != NEW.ID_Toleranz THEN ")
+        sb.Append("IF OLD.xWGS84 IS DISTINCT FROM NEW.xWGS84 OR OLD.yWGS84 IS DISTINCT FROM NEW.yWGS84 OR OLD.ID_Herausgabegenauigkeit IS DISTINCT FROM NEW.ID_Herausgabegenauigkeit OR OLD.ID_Toleranz IS DISTINCT FROM NEW.ID_Toleranz THEN ")
         sb.Append("DELETE FROM tblDatenGeometrie WHERE tblDatenGeometrie.GUID_Daten=NEW.GUID_Daten; ")
         sb.Append("DELETE FROM tblDatenRegionen WHERE tblDatenRegionen.GUID_Daten=NEW.GUID_Daten; ")
         ' RETURN NEW lets the row be written unchanged.
@@ -478,7 +478,7 @@ Public Class clsTriggerProcedures
         sb.Clear()
         sb.Append("IF TG_OP = 'UPDATE' THEN ")
         ' A changed WKB removes the derived geometry rows of that place.
-        sb.Append("IF OLD.WKB != NEW.WKB THEN ")
+        sb.Append("IF OLD.WKB IS DISTINCT FROM NEW.WKB THEN ")
         sb.Append("DELETE FROM tblGeometrieGeometrie WHERE tblGeometrieGeometrie.GUID_Ort=NEW.GUID_Ort; ")
         sb.Append("END IF; END IF; RETURN NEW;")
         _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_Update_Coords_Geometrie", sb.ToString, Enums.eDBMS.PostgreSQL))

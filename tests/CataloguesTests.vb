@@ -77,6 +77,11 @@ Public Class CataloguesTests
         For i As Integer = 0 To oTriggers.Count - 1
             If oTriggers(i).DBMS = eDBMS.Oracle Then Assert.True(oTriggers(i).Name.Length <= 30, oTriggers(i).Name)
         Next
+
+        ' An UPDATE of several rows clears the derived rows of every one of them.
+        Assert.Contains("DELETE FROM tblDatenGeometrie WHERE GUID_Daten IN (SELECT GUID_Daten FROM INSERTED)", oTriggers(0).SQLStatement)
+        Assert.Contains("DELETE FROM tblDatenRegionen WHERE GUID_Daten IN (SELECT GUID_Daten FROM INSERTED)", oTriggers(3).SQLStatement)
+        Assert.Contains("DELETE FROM tblGeometrieGeometrie WHERE GUID_Ort IN (SELECT GUID_Ort FROM INSERTED)", oTriggers(6).SQLStatement)
     End Sub
 
     <Fact>
@@ -86,6 +91,9 @@ Public Class CataloguesTests
         Assert.Equal("MBCS_Update_Coords_Daten", oProcedures(0).Name)
         Assert.Equal("MBCS_LockStatus_Old_GUID_Beobachter", oProcedures(9).Name)
         Assert.Contains("OLD.GUID_Beobachter", oProcedures(9).TriggerProcedureSQL)
+        ' A coordinate set from or to NULL counts as a change.
+        Assert.Contains("IF OLD.xWGS84 IS DISTINCT FROM NEW.xWGS84 OR", oProcedures(0).TriggerProcedureSQL)
+        Assert.DoesNotContain("!=", oProcedures(0).TriggerProcedureSQL)
         Assert.Null(oProcedures(10))
 
         Dim oTriggers As New clsTriggers
