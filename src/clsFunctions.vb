@@ -173,7 +173,6 @@ Public Class clsFunctions
                                        Optional ByVal Schema As String = "") As Boolean
         Dim ExeAccess As IDataBaseAccess = Access()
         Dim SQL As New Text.StringBuilder
-        Dim bReturn As Boolean
 
         If Schema.Trim = "" Then
             Schema = ExeAccess.GetSchemaName(oCnn, "MultiBaseCS", oTrans)
@@ -194,7 +193,7 @@ Public Class clsFunctions
         For i As Integer = 0 To oFields.Count - 1
             oField = oFields(i)
             '** Geometrie-Felder werden nur bei MSSQL und Oracle angelegt.
-            If oField.FieldSQLType.Trim.ToUpper = "GEOMETRY".ToUpper Then
+            If oField.FieldSQLType.Trim.ToUpper = "GEOMETRY" Then
                 Select Case ExeAccess.DBMS(oCnn)
                     Case eDBMS.MSSQL, eDBMS.Oracle
                     Case Else : Continue For
@@ -295,12 +294,7 @@ Public Class clsFunctions
         End If
         SQL.Append(")")
 
-        If ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1 Then
-            bReturn = True
-        Else
-            bReturn = False
-        End If
-        Return bReturn
+        Return ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1
     End Function
 
     ''' <summary>
@@ -311,7 +305,6 @@ Public Class clsFunctions
                                        Optional ByVal Schema As String = "") As Boolean
         Dim ExeAccess As IDataBaseAccess = Access()
         Dim SQL As New Text.StringBuilder
-        Dim bReturn As Boolean
 
         If Schema.Trim = "" Then
             Schema = ExeAccess.GetSchemaName(oCnn, "MultiBaseCS", oTrans)
@@ -369,12 +362,7 @@ Public Class clsFunctions
             SQL.Append(" NOT NULL")
         End If
 
-        If ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1 Then
-            bReturn = True
-        Else
-            bReturn = False
-        End If
-        Return bReturn
+        Return ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1
     End Function
 
     ''' <summary>
@@ -386,14 +374,13 @@ Public Class clsFunctions
                                        Optional ByVal Schema As String = "") As Boolean
         Dim ExeAccess As IDataBaseAccess = Access()
         Dim SQL As New Text.StringBuilder
-        Dim bReturn As Boolean
         Dim bIsSpatial, bIsNumeric As Boolean
         Dim DataTypeName As String
 
         bIsSpatial = False
         bIsNumeric = False
 
-        If oField.FieldSQLType.Trim.ToLower = "GEOMETRY".ToLower Then
+        If oField.FieldSQLType.Trim.ToLower = "geometry" Then
             bIsSpatial = True
         End If
 
@@ -411,11 +398,11 @@ Public Class clsFunctions
         If Not bIsSpatial And Not bIsNumeric Then
             DataTypeName = oField.DataType.FullName.Trim.ToLower
             Select Case DataTypeName
-                Case "System.String".ToLower
+                Case "system.string"
                     If oField.FieldLength = 0 Then
                         Return True
                     End If
-                Case "System.Object".ToLower
+                Case "system.object"
                     Return True
                 Case Else
             End Select
@@ -456,12 +443,7 @@ Public Class clsFunctions
                 End If
         End Select
 
-        If ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1 Then
-            bReturn = True
-        Else
-            bReturn = False
-        End If
-        Return bReturn
+        Return ExeAccess.Execute(oCnn, SQL.ToString, CommandTimeOut, oTrans) > -1
     End Function
 
 End Class
