@@ -11,7 +11,7 @@ Public Class clsField
     Public Property FieldCaption As String = ""
     Public Property DataType As Type = Nothing
 
-    'Properitys
+    'Properties
     Public Property DefaultVisible As Boolean = False
     Public Property SQLField As Boolean = True
     Public Property IsIntelliSense As Boolean = False
@@ -34,7 +34,7 @@ Public Class clsField
         End Get
     End Property
 
-    'Infos frame Properitys
+    'Infos frame Properties
     Public Property FieldLength As Integer
         Get
             If DataType Is Nothing Then Return 0
@@ -65,7 +65,7 @@ Public Class clsField
             Else
                 ' Keeps at most 30 characters, so a 40-character name returns its first 30.
                 If _IndexName.Length < 31 Then
-                    Return _IndexName.ToString
+                    Return _IndexName
                 Else
                     Return _IndexName.Substring(0, 30)
                 End If
