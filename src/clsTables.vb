@@ -46,8 +46,8 @@ Public Class clsTables
                 ' Index is a position in the sorted value array, not an eTables value. The values
                 ' skip 18, 29, 41, 43, 47, 81, 84 and 102, so Table(16) is tblArtenTyp (17),
                 ' Table(17) is tblAtlas (19), and Table(143) is tblUserQuerys (152).
-                Dim newValues() As eTables = System.Enum.GetValues(GetType(eTables))
-                Return New clsTable(newValues.GetValue(Index))
+                Dim TableValues() As eTables = System.Enum.GetValues(GetType(eTables))
+                Return New clsTable(TableValues(Index))
             End If
 
         End Get
@@ -425,7 +425,7 @@ Public Class clsTriggerProcedure
 
     Private _TableVersion As Integer = 0
 
-    Public Property DBMS As Enums.eDBMS = Nothing
+    Public Property DBMS As Enums.eDBMS = Enums.eDBMS.Null
     Public Property Name As String = ""
     Public Property TriggerProcedureSQL As String = ""
     Public Property DeclareSQL As String = ""
@@ -459,7 +459,7 @@ Public Class clsTriggerProcedures
         Dim sb As New StringBuilder
         Dim liFeldNamen As New List(Of String)
 
-        Dim s As String
+        Dim sFeldName As String
 
         _TriggerProcedures.Clear()
         sb.Clear()
@@ -492,21 +492,21 @@ Public Class clsTriggerProcedures
         ' Each key field yields two procedures, giving eight in total plus the two above. The New_
         ' variant checks the incoming row. The Old_ variant checks the existing row and returns
         ' OLD.
-        For Each s In liFeldNamen
+        For Each sFeldName In liFeldNamen
             sb.Clear()
             ' The field name is concatenated into the SQL and comes only from the fixed list
             ' above. If no tblLockStatus row exists, the subquery yields NULL and the change is
             ' allowed. More than one row for the same GUID_Item makes the subquery fail.
-            sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = NEW." & s & ") > 0 THEN ")
+            sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = NEW." & sFeldName & ") > 0 THEN ")
             ' Any lock type above 0 aborts the whole statement with this message.
             sb.Append("RAISE EXCEPTION 'Datensatz im Änderungsschutz';")
             sb.Append("END IF; RETURN NEW;")
-            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_New_" & s, sb.ToString, Enums.eDBMS.PostgreSQL))
+            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_New_" & sFeldName, sb.ToString, Enums.eDBMS.PostgreSQL))
             sb.Clear()
-            sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = OLD." & s & ") > 0 THEN ")
+            sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = OLD." & sFeldName & ") > 0 THEN ")
             sb.Append("RAISE EXCEPTION 'Datensatz im Änderungsschutz';")
             sb.Append("END IF; RETURN OLD;")
-            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_Old_" & s, sb.ToString, Enums.eDBMS.PostgreSQL))
+            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_Old_" & sFeldName, sb.ToString, Enums.eDBMS.PostgreSQL))
         Next
     End Sub
 
