@@ -17,7 +17,7 @@ Public Class clsTriggers
 		Public TableName As String
 
 		''' <summary>
-		''' Name zur Verwendung des Namens inm Namen von Triggern
+		''' Name zur Verwendung des Namens im Namen von Triggern
 		''' </summary>
 		Public TableNameIdentifierOracle As String
 
@@ -72,7 +72,7 @@ Public Class clsTriggers
 		' One builder is reused for every template, so each block must start with Clear or its
 		' SQL would be appended to the previous one.
 		Dim strSQL As New StringBuilder
-		Dim arrTriggerData As New List(Of udtTriggerData)
+		Dim liTriggerData As New List(Of udtTriggerData)
 
 		Me._Triggers.Clear()
 
@@ -182,37 +182,37 @@ Public Class clsTriggers
 		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblGeometrie_Update_Coords", "tblGeometrie", strSQL.ToString, eDBMS.PostgreSQL))
 
 		'Trigger zur Änderungssperre bei existierender Sperre
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblDaten", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDaten"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrie", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrie"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblDaten", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDaten"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrie", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrie"})
 
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblDetails", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDetails"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenZusatz", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDatenZusatz"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieDetails", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieDet"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieOrtstypen", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieOrt"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieShapeData", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieSha"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieTimeLine", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieTim"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblDetails", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDetails"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenZusatz", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDatenZusatz"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieDetails", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieDet"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieOrtstypen", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieOrt"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieShapeData", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieSha"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieTimeLine", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieTim"})
 
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblTrash", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblTrash"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblTrash", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblTrash"})
 
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblHerkunft", .FieldName = "GUID_Herkunft", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblHerkunft"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachter", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachter"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachterLizenzen", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachterLi"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachterMapping", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachterMa"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblRingausgabe", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblRingausgabe"})
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblRinge", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblRinge"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblHerkunft", .FieldName = "GUID_Herkunft", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblHerkunft"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachter", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachter"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachterLizenzen", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachterLi"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblBeobachterMapping", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblBeobachterMa"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblRingausgabe", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblRingausgabe"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblRinge", .FieldName = "GUID_Beobachter", .TableVersion_SQLServer = 300, .TableVersion_PostgreSQL = 318, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblRinge"})
 
 		' This table receives its lock triggers only from version 365 on SQL Server and
 		' PostgreSQL, later than the 300/318 used for the older tables.
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieRegionMapping", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 365, .TableVersion_PostgreSQL = 365, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieReg"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieRegionMapping", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 365, .TableVersion_PostgreSQL = 365, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieReg"})
 
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenAnzahl", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 368, .TableVersion_PostgreSQL = 368, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDatenAnzahl"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenAnzahl", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 368, .TableVersion_PostgreSQL = 368, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblDatenAnzahl"})
 
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieJournal", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 368, .TableVersion_PostgreSQL = 368, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieJou"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblGeometrieJournal", .FieldName = "GUID_Ort", .TableVersion_SQLServer = 368, .TableVersion_PostgreSQL = 368, .TableVersion_Oracle = 368, .TableNameIdentifierOracle = "tblGeometrieJou"})
 
 		' tblDatenWetter gets lock triggers only from version 431 on all three systems.
-		arrTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenWetter", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 431, .TableVersion_PostgreSQL = 431, .TableVersion_Oracle = 431, .TableNameIdentifierOracle = "tblDatenWetter"})
+		liTriggerData.Add(New udtTriggerData With {.TableName = "tblDatenWetter", .FieldName = "GUID_Daten", .TableVersion_SQLServer = 431, .TableVersion_PostgreSQL = 431, .TableVersion_Oracle = 431, .TableNameIdentifierOracle = "tblDatenWetter"})
 
-		For Each a As udtTriggerData In arrTriggerData
+		For Each oTriggerData As udtTriggerData In liTriggerData
 
 			strSQL.Clear()
 			' In SQL Server FOR equals AFTER, so the rows are already written when the check
@@ -223,7 +223,7 @@ Public Class clsTriggers
 			' MAX over every affected row means one locked row rolls back the whole statement.
 			' With no matching tblLockStatus row MAX yields NULL, NULL>0 is not true, and the
 			' change goes through.
-			strSQL.Append("SELECT @ID_LockType=MAX(ID_LockType) FROM tblLockStatus t WHERE t.GUID_Item IN (SELECT " & a.FieldName & " FROM INSERTED) ")
+			strSQL.Append("SELECT @ID_LockType=MAX(ID_LockType) FROM tblLockStatus t WHERE t.GUID_Item IN (SELECT " & oTriggerData.FieldName & " FROM INSERTED) ")
 			strSQL.Append("IF (@ID_LockType>0) ")
 			strSQL.Append("BEGIN ")
 			' ROLLBACK TRANSACTION undoes the caller's entire open transaction, not only the
@@ -234,7 +234,7 @@ Public Class clsTriggers
 			' The SQL Server and PostgreSQL names use the full table name, for example
 			' MBCS_tblDaten_LockStatus_Update. The SQL Server and PostgreSQL pairs therefore
 			' share names per table.
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_SQLServer, "MBCS_" & a.TableName & "_LockStatus_Update", a.TableName, strSQL.ToString, eDBMS.SQLServer_2000) With {.IsDeleteTriggerOnCheck = True})
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_SQLServer, "MBCS_" & oTriggerData.TableName & "_LockStatus_Update", oTriggerData.TableName, strSQL.ToString, eDBMS.SQLServer_2000) With {.IsDeleteTriggerOnCheck = True})
 
 			strSQL.Clear()
 			strSQL.Append("AFTER DELETE AS ")
@@ -242,18 +242,18 @@ Public Class clsTriggers
 			strSQL.Append("BEGIN ")
 			' Deletes are checked against the DELETED pseudo-table, since INSERTED is empty on
 			' a delete.
-			strSQL.Append("SELECT @ID_LockType=MAX(ID_LockType) FROM tblLockStatus t WHERE t.GUID_Item IN (SELECT " & a.FieldName & " FROM DELETED) ")
+			strSQL.Append("SELECT @ID_LockType=MAX(ID_LockType) FROM tblLockStatus t WHERE t.GUID_Item IN (SELECT " & oTriggerData.FieldName & " FROM DELETED) ")
 			strSQL.Append("IF (@ID_LockType>0) ")
 			strSQL.Append("BEGIN ")
 			strSQL.Append("ROLLBACK TRANSACTION RETURN ")
 			strSQL.Append("END ")
 			strSQL.Append("END")
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_SQLServer, "MBCS_" & a.TableName & "_LockStatus_Delete", a.TableName, strSQL.ToString, eDBMS.SQLServer_2000) With {.IsDeleteTriggerOnCheck = True})
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_SQLServer, "MBCS_" & oTriggerData.TableName & "_LockStatus_Delete", oTriggerData.TableName, strSQL.ToString, eDBMS.SQLServer_2000) With {.IsDeleteTriggerOnCheck = True})
 
 			strSQL.Clear()
 			' Unquoted Oracle identifiers are stored in upper case, so the table name is
 			' upper-cased to match.
-			strSQL.Append("AFTER UPDATE OR INSERT ON " & a.TableName.ToUpper & " ")
+			strSQL.Append("AFTER UPDATE OR INSERT ON " & oTriggerData.TableName.ToUpper & " ")
 			strSQL.Append("REFERENCING NEW AS NEW ")
 			strSQL.Append("FOR EACH ROW ")
 			strSQL.Append("DECLARE ID_LOCKTYPE NUMBER(10,0); ")
@@ -261,7 +261,7 @@ Public Class clsTriggers
 			' NVL turns "no lock row" into 0. UPPER on both sides makes the GUID match ignore
 			' case. The tripled quotes put the column value inside a quoted literal of the
 			' dynamic statement.
-			strSQL.Append("EXECUTE IMMEDIATE 'SELECT NVL(MAX(ID_LOCKTYPE),0) AS ID_LOCKTYPE FROM TBLLOCKSTATUS WHERE UPPER(TBLLOCKSTATUS.GUID_ITEM) = UPPER(''' || :NEW." & a.FieldName.ToUpper & " || ''')' INTO ID_LOCKTYPE; ")
+			strSQL.Append("EXECUTE IMMEDIATE 'SELECT NVL(MAX(ID_LOCKTYPE),0) AS ID_LOCKTYPE FROM TBLLOCKSTATUS WHERE UPPER(TBLLOCKSTATUS.GUID_ITEM) = UPPER(''' || :NEW." & oTriggerData.FieldName.ToUpper & " || ''')' INTO ID_LOCKTYPE; ")
 			strSQL.Append("IF(ID_LOCKTYPE > 0) THEN ")
 			' -20101 lies in the -20000 to -20999 range reserved for RAISE_APPLICATION_ERROR.
 			' Raising it aborts the row change.
@@ -271,37 +271,37 @@ Public Class clsTriggers
 			' The Oracle name uses TableNameIdentifierOracle, at most 15 characters, to stay
 			' within Oracle's 30-character identifier limit. Example: "MBCS_" (5) +
 			' "tblGeometrieReg" (15) + "_LOCK_UP" (8) = 28.
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_Oracle, "MBCS_" & a.TableNameIdentifierOracle & "_LOCK_UP", a.TableName, strSQL.ToString, eDBMS.Oracle))
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_Oracle, "MBCS_" & oTriggerData.TableNameIdentifierOracle & "_LOCK_UP", oTriggerData.TableName, strSQL.ToString, eDBMS.Oracle))
 
 			strSQL.Clear()
-			strSQL.Append("AFTER DELETE ON " & a.TableName.ToUpper & " ")
+			strSQL.Append("AFTER DELETE ON " & oTriggerData.TableName.ToUpper & " ")
 			strSQL.Append("REFERENCING OLD AS OLD ")
 			strSQL.Append("FOR EACH ROW ")
 			strSQL.Append("DECLARE ID_LOCKTYPE NUMBER(10,0); ")
 			strSQL.Append("BEGIN ")
-			strSQL.Append("EXECUTE IMMEDIATE 'SELECT NVL(MAX(ID_LOCKTYPE),0) AS ID_LOCKTYPE FROM TBLLOCKSTATUS WHERE UPPER(TBLLOCKSTATUS.GUID_ITEM) = UPPER(''' || :OLD." & a.FieldName.ToUpper & " || ''')' INTO ID_LOCKTYPE; ")
+			strSQL.Append("EXECUTE IMMEDIATE 'SELECT NVL(MAX(ID_LOCKTYPE),0) AS ID_LOCKTYPE FROM TBLLOCKSTATUS WHERE UPPER(TBLLOCKSTATUS.GUID_ITEM) = UPPER(''' || :OLD." & oTriggerData.FieldName.ToUpper & " || ''')' INTO ID_LOCKTYPE; ")
 			strSQL.Append("IF(ID_LOCKTYPE > 0) THEN ")
 			strSQL.Append("RAISE_APPLICATION_ERROR(-20101,'Datensatz im Änderungsschutz'); ")
 			strSQL.Append("END IF; ")
 			strSQL.Append("END;")
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_Oracle, "MBCS_" & a.TableNameIdentifierOracle & "_LOCK_DE", a.TableName, strSQL.ToString, eDBMS.Oracle))
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_Oracle, "MBCS_" & oTriggerData.TableNameIdentifierOracle & "_LOCK_DE", oTriggerData.TableName, strSQL.ToString, eDBMS.Oracle))
 
 			strSQL.Clear()
-			strSQL.Append("BEFORE INSERT OR UPDATE ON " & a.TableName.ToUpper & " ")
+			strSQL.Append("BEFORE INSERT OR UPDATE ON " & oTriggerData.TableName.ToUpper & " ")
 			strSQL.Append("FOR EACH ROW ")
 			' One PostgreSQL function per key column, shared by every table keyed on it, for
 			' example MBCS_LockStatus_New_GUID_Daten(). It must exist before this trigger is
 			' created.
-			strSQL.Append("EXECUTE PROCEDURE MBCS_LockStatus_New_" & a.FieldName & "()")
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_PostgreSQL, "MBCS_" & a.TableName & "_LockStatus_Update", a.TableName, strSQL.ToString, eDBMS.PostgreSQL))
+			strSQL.Append("EXECUTE PROCEDURE MBCS_LockStatus_New_" & oTriggerData.FieldName & "()")
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_PostgreSQL, "MBCS_" & oTriggerData.TableName & "_LockStatus_Update", oTriggerData.TableName, strSQL.ToString, eDBMS.PostgreSQL))
 
 			strSQL.Clear()
 			' PostgreSQL checks deletes in a BEFORE trigger, so the row function can stop the
 			' delete before it happens.
-			strSQL.Append("BEFORE DELETE ON " & a.TableName.ToUpper & " ")
+			strSQL.Append("BEFORE DELETE ON " & oTriggerData.TableName.ToUpper & " ")
 			strSQL.Append("FOR EACH ROW ")
-			strSQL.Append("EXECUTE PROCEDURE MBCS_LockStatus_Old_" & a.FieldName & "()")
-			Me._Triggers.Add(New clsTrigger(a.TableVersion_PostgreSQL, "MBCS_" & a.TableName & "_LockStatus_Delete", a.TableName, strSQL.ToString, eDBMS.PostgreSQL))
+			strSQL.Append("EXECUTE PROCEDURE MBCS_LockStatus_Old_" & oTriggerData.FieldName & "()")
+			Me._Triggers.Add(New clsTrigger(oTriggerData.TableVersion_PostgreSQL, "MBCS_" & oTriggerData.TableName & "_LockStatus_Delete", oTriggerData.TableName, strSQL.ToString, eDBMS.PostgreSQL))
 
 		Next
 
