@@ -15,7 +15,7 @@ Public Class clsDeletedObject
     ''' <summary>
     ''' Datenbanksystem, in dem das Objekt gelöscht werden soll.
     ''' </summary>
-    Property DBMS As eDBMS = 0
+    Property DBMS As eDBMS = eDBMS.Null
 
     Enum eType
         Table = 1
@@ -44,10 +44,10 @@ Public Class clsDeletedObject
 	ReadOnly Property TableVersion As Integer = 0
 
     ''' <summary>
-    ''' TableVersion and Type can only be set here. If omitted, TableName stays "" and DBMS stays 0.
+    ''' TableVersion and Type can only be set here. If omitted, TableName stays "" and DBMS stays eDBMS.Null.
     ''' WorkTime keeps AfterSpecialFunctions unless it is set after construction.
     ''' </summary>
-    Sub New(TableVersion As Integer, Type As eType, Name As String, Optional TableName As String = "", Optional DBMS As eDBMS = 0)
+    Sub New(TableVersion As Integer, Type As eType, Name As String, Optional TableName As String = "", Optional DBMS As eDBMS = eDBMS.Null)
         _TableVersion = TableVersion
         _Type = Type
         Me.Name = Name

@@ -81,10 +81,10 @@ Public Class clsMultiIndex
 
 
     ''' <summary>
-    ''' Omitting DBMS leaves the enum at its zero value. Passing Nothing for the strings replaces
+    ''' Omitting DBMS leaves it at eDBMS.Null. Passing Nothing for the strings replaces
     ''' their empty-string defaults, because no check is made.
     ''' </summary>
-    Public Sub New(ByVal TableVersion As Integer, ByVal Name As String, ByVal TableName As String, ByVal MultiIndexSQL As String, Optional ByVal DBMS As eDBMS = Nothing)
+    Public Sub New(ByVal TableVersion As Integer, ByVal Name As String, ByVal TableName As String, ByVal MultiIndexSQL As String, Optional ByVal DBMS As eDBMS = eDBMS.Null)
         Me._TableVersion = TableVersion
         Me.Name = Name
         Me.TableName = TableName

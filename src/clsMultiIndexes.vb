@@ -98,7 +98,7 @@ Public Class clsMultiIndexes
 #Region "Properties"
 
   ''' <summary>
-  ''' haltet das Objekt mit dem Index <paramref name="Index"/>
+  ''' liefert das Objekt mit dem Index <paramref name="Index"/>
   ''' </summary>
   ''' <param name="Index">Index des gewünschten Objektes</param>
   ''' <returns>Objekt</returns>
